@@ -188,8 +188,7 @@ Partial Public Class DBO_PersonTableAdapter
      Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
     Private Sub InitConnection()
         Me._connection = New Global.System.Data.SqlClient.SqlConnection()
-        Me._connection.ConnectionString = "Data Source=dbhost.example\SQLINSTANCE;Initial Catalog=AdventureWorks2012;Integrated Secur"& _ 
-            "ity=True"
+        Me._connection.ConnectionString = Global.System.Configuration.ConfigurationManager.ConnectionStrings("ConnStr").ConnectionString
     End Sub
     
     <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _

@@ -11,6 +11,7 @@ dotnet build TestCaptureDeletedRecords.slnx -nologo -v q
 
 if command -v cupsd >/dev/null; then
   pgrep -x cupsd >/dev/null || cupsd
+  until lpstat -r >/dev/null 2>&1; do sleep 0.2; done
   lpstat -p PDF >/dev/null 2>&1 || { lpadmin -p PDF -v cups-pdf:/ -m lsb/usr/cups-pdf/CUPS-PDF_noopt.ppd -E && lpadmin -d PDF; }
 fi
 
@@ -23,7 +24,7 @@ until (exec 3<>"/dev/tcp/127.0.0.1/$port") 2>/dev/null; do
 done
 
 if [ "${1:-}" = test ]; then
-  xvfb-run -a dotnet test tests/TestCaptureDeletedRecords.Tests.vbproj --no-build
+  xvfb-run -a -s "-screen 0 1024x768x24 -noreset" dotnet test tests/TestCaptureDeletedRecords.Tests.vbproj --no-build
 else
   mono 002_TestCaptureDeletedRecords/src/bin/Debug/net48/TestCaptureDeletedRecords.exe
 fi

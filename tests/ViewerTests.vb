@@ -128,14 +128,16 @@ Public Class ViewerTests
                           End If
                       End Sub, Sub() Part(Of Button)(form, "tbPrint").PerformClick())
         End Using
+        ' The PDF that cups-pdf writes for the job, once its size holds still.
         Dim pdf As FileInfo = Nothing
+        Dim size = -1L
         For wait = 1 To 60
-            pdf = If(Directory.Exists(pdfDir), New DirectoryInfo(pdfDir).GetFiles("*.pdf").Where(Function(f) f.LastWriteTime >= started).FirstOrDefault(), Nothing)
-            If pdf IsNot Nothing Then Exit For
             Threading.Thread.Sleep(500)
+            pdf = If(Directory.Exists(pdfDir), New DirectoryInfo(pdfDir).GetFiles("*.pdf").FirstOrDefault(Function(f) f.LastWriteTime >= started), Nothing)
+            If pdf IsNot Nothing AndAlso pdf.Length > 0 AndAlso pdf.Length = size Then Exit For
+            size = If(pdf Is Nothing, -1L, pdf.Length)
         Next
         Assert.NotNull(pdf)
-        Threading.Thread.Sleep(1000)
         Dim text = Process.Start(New ProcessStartInfo("pdftotext", "-layout """ & pdf.FullName & """ -") With {.UseShellExecute = False, .RedirectStandardOutput = True}).StandardOutput.ReadToEnd()
         Dim pages = text.Split(ChrW(12)).Where(Function(p) p.Trim().Length > 0).ToList()
         Assert.True(pages.Count > 1, "rows that don't fit on one page go on the next")

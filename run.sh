@@ -10,8 +10,8 @@ port=14330   # the port that ConnStr names in the app.config files
 dotnet build TestCaptureDeletedRecords.slnx -nologo -v q
 
 if command -v cupsd >/dev/null; then
-  pgrep -x cupsd >/dev/null || cupsd
-  until lpstat -r >/dev/null 2>&1; do sleep 0.2; done
+  lpstat -r 2>/dev/null | grep -q "scheduler is running" || cupsd
+  until lpstat -r 2>/dev/null | grep -q "scheduler is running"; do sleep 0.2; done
   lpstat -p PDF >/dev/null 2>&1 || { lpadmin -p PDF -v cups-pdf:/ -m lsb/usr/cups-pdf/CUPS-PDF_noopt.ppd -E && lpadmin -d PDF; }
 fi
 

@@ -297,7 +297,7 @@ ORDER BY CONVERT(VARCHAR(10), DATETIME_WHEN_DELETE, 102) DESC
                 ' Leaves are attached to a date group by comparing the row's DB string with that
                 ' group's DD string.
                 For Each ur As DataRow In (From sl In tblObrisanihSlogova Where sl("DB").ToString().Equals(sDatum))
-                    Dim ChildNode As TreeNode = New TreeNode(ur("APP_USER").ToString().Trim() + " " + CDate(ur("DATETIME_WHEN_DELETE")).ToString("dd.MM.yyyy. hh:mm_ss") + " ID=" + ur("ID").ToString().Trim())
+                    Dim ChildNode As TreeNode = New TreeNode(ur("APP_USER").ToString().Trim() + " " + CDate(ur("DATETIME_WHEN_DELETE")).ToString("dd.MM.yyyy. HH:mm_ss") + " ID=" + ur("ID").ToString().Trim())
                     ChildNode.SelectedImageIndex = 2
                     ChildNode.ImageIndex = ChildNode.SelectedImageIndex
                     ChildNode.Tag = ur("ID")
@@ -382,6 +382,8 @@ ORDER BY CONVERT(VARCHAR(10), DATETIME_WHEN_DELETE, 102) DESC
     Private isFiltered As Boolean = False
 
 
+    Private Declare Function DestroyIcon Lib "user32.dll" (ByVal hIcon As IntPtr) As Boolean
+
     Private Sub btn_Paint(ByVal s As Object, ByVal e As System.Windows.Forms.PaintEventArgs)
         Try
             Dim assem As [Reflection].Assembly = [Reflection].Assembly.GetExecutingAssembly()
@@ -424,6 +426,12 @@ ORDER BY CONVERT(VARCHAR(10), DATETIME_WHEN_DELETE, 102) DESC
             ' This centers the icon, for example x = 32 / 2 - 24 / 2 = 4 for a 32-pixel button and
             ' a 24-pixel icon.
             e.Graphics.DrawIcon(ltImg, CInt(((CType(s, Button)).Width / 2) - (ltImg.Width / 2)), CInt(((CType(s, Button)).Height / 2) - ltImg.Height / 2))
+            ' Each paint makes a new icon, so it and what it came from are released at once. The
+            ' handle is a Windows icon, to be destroyed, only on Windows, where user32 is.
+            ltImg.Dispose()
+            If Environment.OSVersion.Platform = PlatformID.Win32NT Then DestroyIcon(hic)
+            ltBmp.Dispose()
+            fileStream.Dispose()
         Catch ex As Exception
             If System.Diagnostics.Debugger.IsAttached Then System.Diagnostics.Debugger.Break()
         End Try

@@ -26,5 +26,5 @@ done
 if [ "${1:-}" = test ]; then
   xvfb-run -a -s "-screen 0 1024x768x24 -noreset" dotnet test tests/TestCaptureDeletedRecords.Tests.vbproj --no-build
 else
-  mono 002_TestCaptureDeletedRecords/src/bin/Debug/net48/TestCaptureDeletedRecords.exe
+  mono TestCaptureDeletedRecords/bin/Debug/net48/TestCaptureDeletedRecords.exe
 fi

@@ -66,7 +66,7 @@ ORDER BY CONVERT(VARCHAR(10), DATETIME_WHEN_DELETE, 102) DESC
         Return result
     End Function
 
-    Private Sub IrViewDeleted_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub ViewDeleted_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         btnIzradi.Enabled = True
         btnOdustani.Enabled = True
@@ -103,7 +103,7 @@ ORDER BY CONVERT(VARCHAR(10), DATETIME_WHEN_DELETE, 102) DESC
         tvNavigacija.Nodes.Add(nodeRoot)
     End Sub
 
-    Private Sub TcNavigacija_AfterSelect(ByVal sender As System.Object, ByVal e As System.Windows.Forms.TreeViewEventArgs) Handles tvNavigacija.AfterSelect
+    Private Sub tvNavigacija_AfterSelect(ByVal sender As System.Object, ByVal e As System.Windows.Forms.TreeViewEventArgs) Handles tvNavigacija.AfterSelect
         ' A count above 1 means the tree holds more than the root node, so at least one date group
         ' exists.
         If (tvNavigacija.GetNodeCount(True) > 1) Then
@@ -180,7 +180,7 @@ ORDER BY CONVERT(VARCHAR(10), DATETIME_WHEN_DELETE, 102) DESC
         Return columnName + "@" + zaglavlje
     End Function
 
-    Private Sub TcNavigacija_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles tvNavigacija.MouseDown
+    Private Sub tvNavigacija_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles tvNavigacija.MouseDown
         Dim node = tvNavigacija.GetNodeAt(e.X, e.Y)
 
         ' A right click selects the node under the pointer before MouseUp shows the matching menu.

@@ -19,9 +19,9 @@ Public Class ViewDeleted
             ' then _ and the delete schema. For example, table dbo.Orders with schema del gives
             ' CDC_dbo_Orders_del.
             Dim stm As XElement = <a>SELECT is_Disabled FROM sys.triggers WHERE name ='CDC_<%= dvc.mainTableName.Replace(".", "_") %>_<%= dvc.mainDelSchemaName %>'</a>
-            Dim ss = DataHelper.ExecuteScalar(stm.Value, dvc.myConnString, Nothing)
+            Dim status = DataHelper.ExecuteScalar(stm.Value, dvc.myConnString, Nothing)
 
-            SetStatus(ss)
+            SetStatus(status)
         Catch ex As Exception
             ' Any failure here, including while loading the tables, leaves the status as UNKNOWEN
             ' but still opens the form.
@@ -35,7 +35,6 @@ Public Class ViewDeleted
     ''' </summary>
     Private Function FillTables(user As String, slog As String, saOpisom As Boolean, saDatumima As Boolean, saMesom As Boolean) As Boolean
 
-        Dim result As Boolean = True
         If (saMesom) Then
             ' Style 102 in the DB column gives yyyy.mm.dd, which MyDataBind matches against the DD
             ' column of the date query. Both CONVERT calls must keep the same style. Rows come
@@ -63,7 +62,7 @@ ORDER BY CONVERT(VARCHAR(10), DATETIME_WHEN_DELETE, 102) DESC
             ' throws otherwise.
             Me.OpisDataTable = DataHelper.GetColumnFriendlyName(dvc.mainTableName.Split("."c)(0), dvc.mainTableName.Split("."c)(1), dvc.myConnString)
         End If
-        Return result
+        Return True
     End Function
 
     Private Sub ViewDeleted_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
@@ -126,12 +125,12 @@ ORDER BY CONVERT(VARCHAR(10), DATETIME_WHEN_DELETE, 102) DESC
         ElseIf (IsLeaf(tvNavigacija)) Then
 
             EnableRightSide()
-            Dim selectedNode3 = tvNavigacija.SelectedNode
+            Dim selectedNode = tvNavigacija.SelectedNode
             ' Tag holds the ID column value set in MyDataBind.
-            Dim idd As Integer = CInt(selectedNode3.Tag)
+            Dim id As Integer = CInt(selectedNode.Tag)
 
 
-            Dim xmlRecord As String = (From record In DVDeletedTable Where CInt(record("ID")).Equals(idd)).ElementAtOrDefault(0)("ORIGINAL_ROW").ToString().Trim()
+            Dim xmlRecord As String = (From record In DVDeletedTable Where CInt(record("ID")).Equals(id)).ElementAtOrDefault(0)("ORIGINAL_ROW").ToString().Trim()
 
             Dim xDocRecord As XDocument = Nothing
             Try
@@ -458,10 +457,10 @@ ORDER BY CONVERT(VARCHAR(10), DATETIME_WHEN_DELETE, 102) DESC
 
             Dim stm2 As XElement = <a>SELECT is_Disabled FROM sys.triggers WHERE name ='CDC_<%= dvc.mainTableName.Replace(".", "_") %>_<%= dvc.mainDelSchemaName %>'</a>
 
-            Dim ss = DataHelper.ExecuteScalar(stm2.Value, dvc.myConnString, Nothing)
-            isDisabled = CBool(ss)
+            Dim status = DataHelper.ExecuteScalar(stm2.Value, dvc.myConnString, Nothing)
+            isDisabled = CBool(status)
 
-            SetStatus(ss)
+            SetStatus(status)
             If Not oldIsDisabled = isDisabled Then
                 MsgBox("Status updated successfully!")
             Else
